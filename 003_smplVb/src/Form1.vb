@@ -96,6 +96,9 @@ Public Class Form1
                     j = j + 1
                 End If
             Next i
+            ' Only the j AP48 boards found are listed; with none, everything stays disabled.
+            gDeviceList.BoardCount = j
+            If j = 0 Then Exit Sub
 
             cbxBoardNo.Items.Clear()
 
