@@ -31,12 +31,9 @@ int AW_GetBoardCount(unsigned int *boardCount)
     unsigned int count = 0;
     int i;
 
-    for (i = 0; i < MAX_BOARDS; i++) {
+    for (i = 0; i < MAX_BOARDS; i++)
         free(boards[i].mem);
-        boards[i].mem = NULL;
-        boards[i].type = 0;
-        boards[i].memSize = 0;
-    }
+    memset(boards, 0, sizeof boards);
     while (p != NULL && *p != '\0') {
         char *end;
         unsigned long no = strtoul(p, &end, 16), type, memSize;
