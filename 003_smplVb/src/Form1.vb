@@ -184,9 +184,9 @@ Public Class Form1
         ' The driver takes the board number, not the list position.
         gBoardNo = gDeviceList.DeviceInfo(BoardListIndex).BoardNo
 
-        ' Empty or non-hex text, including a "0x" prefix, sends address 0, while more than 8 hex
-        ' digits makes Convert throw an OverflowException.
-        If Regex.IsMatch(tbxAddress.Text, "^[0-9A-Fa-f]+$") Then
+        ' Empty or non-hex text, including a "0x" prefix, sends address 0, as does a value of more
+        ' than 8 hex digits after any leading zeros.
+        If Regex.IsMatch(tbxAddress.Text, "^0*[0-9A-Fa-f]{1,8}$") Then
             gAddress = Convert.ToUInt32(tbxAddress.Text, 16)
         Else
             gAddress = 0
@@ -197,16 +197,15 @@ Public Class Form1
         ' Data is parsed only for writes, and for reads SetResultParam overwrites the box.
         If (Flg And FLG_READ_WRITE_MASK) = FLG_WRITE Then
             If (Flg And FLG_BYTE_WORD_MASK) = FLG_BYTE Then
-                If Regex.IsMatch(tbxData.Text, "^[0-9A-Fa-f]+$") Then
-                    ' A value above FF matches the pattern but makes Convert throw an
-                    ' OverflowException.
+                If Regex.IsMatch(tbxData.Text, "^0*[0-9A-Fa-f]{1,2}$") Then
+                    ' A value above FF does not match the pattern and sends 0 as well.
                     gBData = Convert.ToByte(tbxData.Text, 16)
                 Else
                     gBData = 0
                 End If
                 tbxData.Text = gBData.ToString("X").PadLeft(2, "0")
             Else
-                If Regex.IsMatch(tbxData.Text, "^[0-9A-Fa-f]+$") Then
+                If Regex.IsMatch(tbxData.Text, "^0*[0-9A-Fa-f]{1,4}$") Then
                     gWData = Convert.ToUInt16(tbxData.Text, 16)
                 Else
                     gWData = 0

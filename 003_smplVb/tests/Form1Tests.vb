@@ -123,13 +123,19 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub NonHexInputSendsZeroAndAnAddressPastMemSizeShowsTheDriversError()
+    Public Sub NonHexOrTooLargeInputSendsZeroAndAnAddressPastMemSizeShowsTheDriversError()
         GetDeviceInfo("0:20:FF")
         Ctl("tbxAddress").Text = "0x10"
         Ctl("tbxData").Text = "zz"
         Click("btnWriteByte")
         Assert.Equal({"0000", "00", "0"}, Echo())
         Ctl("tbxData").Text = ""
+        Click("btnWriteWord")
+        Assert.Equal({"0000", "0000", "0"}, Echo())
+        Ctl("tbxData").Text = "1FF"
+        Click("btnWriteByte")
+        Assert.Equal({"0000", "00", "0"}, Echo())
+        Ctl("tbxData").Text = "12345"
         Click("btnWriteWord")
         Assert.Equal({"0000", "0000", "0"}, Echo())
         Ctl("tbxAddress").Text = "100"
