@@ -164,13 +164,10 @@ Public Class Form1
             Select Case gDeviceList.DeviceInfo(i).BoardType
                 Case AW_TYPE_AP4801
                     str = "AP48-01"
-                    Exit Select
                 Case AW_TYPE_AP4802
                     str = "AP48-02"
-                    Exit Select
                 Case Else
                     str = "unknown"
-                    Exit Select
             End Select
             lblBoardName.Text = str
         End If
