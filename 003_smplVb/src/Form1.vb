@@ -84,7 +84,7 @@ Public Class Form1
             j = 0
             ' Board numbers 0 to 15 are scanned, and any negative return ends the handler before
             ' the combo box is filled.
-            For i = CType(0, UInt16) To CType(15, UInt16)
+            For i = 0 To 15
                 If AW_Get1DeviceInfo(i, BoardType, MemSize) < 0 Then
                     Exit Sub
                 End If
@@ -104,7 +104,7 @@ Public Class Form1
 
             ' Combo box index i matches DeviceInfo index i, which GetInputParam and the selection
             ' handler rely on.
-            For i = CType(0, UInt16) To CType(gDeviceList.BoardCount - 1, UInt16)
+            For i = 0 To CType(gDeviceList.BoardCount - 1, UInt16)
                 ' Board numbers are shown in lowercase hex, so board 10 appears as "a".
                 cbxBoardNo.Items.Add(Convert.ToString(gDeviceList.DeviceInfo(i).BoardNo, 16))
             Next i
